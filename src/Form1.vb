@@ -28,7 +28,7 @@ Partial Public Class Form1
     ''' constructor throw here.
     ''' </summary>
     Private Sub MenuItem2_DrawItem(ByVal sender As Object, ByVal e As System.Windows.Forms.DrawItemEventArgs) Handles MenuItem2.DrawItem
-        Dim m_Icon As New Icon("C:\Documents and Settings\Usuario\Escritorio\iconmenu\Open.ico")
+        Dim m_Icon As New Icon("iconmenu\Open.ico")
         DrawItems(e, MenuItem2, m_Icon)
 
     End Sub
@@ -38,7 +38,7 @@ Partial Public Class Form1
     End Sub
 
     Private Sub MenuItem3_DrawItem(ByVal sender As Object, ByVal e As System.Windows.Forms.DrawItemEventArgs) Handles MenuItem3.DrawItem
-        Dim m_Icon As New Icon("C:\Documents and Settings\Usuario\Escritorio\iconmenu\Save.ico")
+        Dim m_Icon As New Icon("iconmenu\Save.ico")
         ' Passing Nothing sends DrawItems into its check-mark branch, so this entry shows a tick
         ' instead of an icon.
         DrawItems(e, MenuItem3, Nothing)
@@ -52,7 +52,7 @@ Partial Public Class Form1
     Private Sub MenuItem5_DrawItem(ByVal sender As Object, ByVal e As System.Windows.Forms.DrawItemEventArgs) Handles MenuItem5.DrawItem
 
         e.Graphics.CompositingQuality = CompositingQuality.HighQuality
-        Dim m_Icon As New Icon("C:\Documents and Settings\Usuario\Escritorio\iconmenu\exit.ico")
+        Dim m_Icon As New Icon("iconmenu\exit.ico")
         DrawItems(e, MenuItem5, m_Icon)
     End Sub
 
