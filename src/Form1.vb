@@ -30,6 +30,7 @@ Partial Public Class Form1
     Private Sub MenuItem2_DrawItem(ByVal sender As Object, ByVal e As System.Windows.Forms.DrawItemEventArgs) Handles MenuItem2.DrawItem
         Dim m_Icon As New Icon("iconmenu\Open.ico")
         DrawItems(e, MenuItem2, m_Icon)
+        m_Icon.Dispose()
 
     End Sub
 
@@ -42,6 +43,7 @@ Partial Public Class Form1
         ' Passing Nothing sends DrawItems into its check-mark branch, so this entry shows a tick
         ' instead of an icon.
         DrawItems(e, MenuItem3, Nothing)
+        m_Icon.Dispose()
 
     End Sub
 
@@ -54,6 +56,7 @@ Partial Public Class Form1
         e.Graphics.CompositingQuality = CompositingQuality.HighQuality
         Dim m_Icon As New Icon("iconmenu\exit.ico")
         DrawItems(e, MenuItem5, m_Icon)
+        m_Icon.Dispose()
     End Sub
 
     Private Sub MenuItem5_MeasureItem(ByVal sender As Object, ByVal e As System.Windows.Forms.MeasureItemEventArgs) Handles MenuItem5.MeasureItem

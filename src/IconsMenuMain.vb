@@ -49,6 +49,7 @@ Module IconsMenuMain
                 End If
                 EvDrawItems.Graphics.DrawRectangle(BorderPen, 1, EvDrawItems.Bounds.Top, 20, 20)
                 EvDrawItems.Graphics.DrawRectangle(BorderPen, 3, EvDrawItems.Bounds.Top + 2, 16, 16)
+                BorderPen.Dispose()
             End If
 
         ElseIf Mi.Checked Then
@@ -58,14 +59,15 @@ Module IconsMenuMain
                 BorderPen = New Pen(Color.Gray)
             End If
             EvDrawItems.Graphics.DrawRectangle(BorderPen, 1, EvDrawItems.Bounds.Top, 20, 20)
+            BorderPen.Dispose()
             Dim Checkpoints(2) As Point
             Checkpoints(0) = New Point(15, EvDrawItems.Bounds.Top + 6)
             Checkpoints(1) = New Point(8, EvDrawItems.Bounds.Top + 13)
             Checkpoints(2) = New Point(5, EvDrawItems.Bounds.Top + 10)
             If Mi.Enabled Then
-                EvDrawItems.Graphics.DrawLines(New Pen(Color.Black), Checkpoints)
+                EvDrawItems.Graphics.DrawLines(Pens.Black, Checkpoints)
             Else
-                EvDrawItems.Graphics.DrawLines(New Pen(Color.Gray), Checkpoints)
+                EvDrawItems.Graphics.DrawLines(Pens.Gray, Checkpoints)
             End If
         End If
 
