@@ -114,7 +114,7 @@ Module IconsMenuMain
         ' "Alt+F10".
         If Mi.ShowShortcut And (Mi.Shortcut <> 0) Then
             Dim k As Keys = Mi.Shortcut
-            t = t & Chr(9) & TypeDescriptor.GetConverter(GetType(Keys)).ConvertToString(k)
+            t = t & vbTab & TypeDescriptor.GetConverter(GetType(Keys)).ConvertToString(k)
         End If
         Return t
     End Function
