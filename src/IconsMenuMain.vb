@@ -110,9 +110,8 @@ Module IconsMenuMain
     Public Function GetRealText(ByVal Mi As MenuItem) As String
         Dim t As String
         t = Mi.Text
-        ' A Shortcut of 0 means none. Example: "&Nuevo" with AltF10 becomes "&Nuevo", a tab, then
-        ' "Alt+F10".
-        If Mi.ShowShortcut And (Mi.Shortcut <> 0) Then
+        ' Example: "&Nuevo" with AltF10 becomes "&Nuevo", a tab, then "Alt+F10".
+        If Mi.ShowShortcut And (Mi.Shortcut <> Shortcut.None) Then
             Dim k As Keys = Mi.Shortcut
             t = t & vbTab & TypeDescriptor.GetConverter(GetType(Keys)).ConvertToString(k)
         End If
